@@ -6,11 +6,7 @@ Partial Public Class Form1
 
 #Region "Window Load"
 
-    ''' <summary>
-    ''' There is no Handles clause, so this runs only if it is attached to the Load event with
-    ''' AddHandler.
-    ''' </summary>
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The images are captured before anything else. The export saves the top and bottom fields
         ' as held, without re-reading PictureBox1 and PictureBox2.
         _TopImage = PictureBox1.Image
