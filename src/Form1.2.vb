@@ -481,4 +481,68 @@ Partial Public Class Form1
         PictureBox20.Image = CType(Img.Clone, Image)
     End Sub
 
+    ''' <summary>
+    ''' Renders the main menu: the three menu icons of PictureBox3's sheet at (16,64), (96,64) and
+    ''' (176,64), the places Button14_Click_1 slices from the bottom background, each named below.
+    ''' The icon under the pointer shows the sheet's left column, the selected face; the others
+    ''' show the right column.
+    ''' </summary>
+    Sub sim_main_menu()
+        Dim i As Integer = 0
+        Dim medFont As Drawing.Font = New Drawing.Font("Microsoft Sans Serif", 8, FontStyle.Regular)
+        Dim smallFont As Drawing.Font = New Drawing.Font("Microsoft Sans Serif", 7, FontStyle.Regular)
+        Dim sb As New SolidBrush(Button10.BackColor)
+        Dim stringFormat As New StringFormat()
+        stringFormat.FormatFlags = StringFormatFlags.NoWrap
+        Dim Img_Icon As System.Drawing.Bitmap
+        Dim grIcon As Drawing.Graphics
+        Dim grTemp As Drawing.Graphics
+        Dim Img_bg As Image = PictureBox2.Image
+        Dim Img As System.Drawing.Bitmap
+        Dim x As Single = 0
+        Dim y As Single = 176
+        Dim icon_x As Integer
+        Dim icon_names() As String = {Games_Homebrew_Str(language), Media_str(language), Settings_Misc_Str(language)}
+        Dim rect_dest, rect As Rectangle
+
+        Img = New Drawing.Bitmap(256, 192, Imaging.PixelFormat.Format24bppRgb)
+        grTemp = System.Drawing.Graphics.FromImage(Img)
+        grTemp.InterpolationMode = InterpolationMode.HighQualityBicubic
+
+        grTemp.DrawImage(Img_bg, 0, 0, 256, 192)
+
+        Dim size As SizeF
+        For i = 0 To 2
+            icon_x = 16 + i * 80
+            Img_Icon = New Drawing.Bitmap(64, 64, Imaging.PixelFormat.Format24bppRgb)
+            grIcon = Drawing.Graphics.FromImage(Img_Icon)
+            ' Row i of the sheet holds this icon: x 0 is its selected face, x 64 its unselected one.
+            If bottom_x >= icon_x And bottom_x < icon_x + 64 And bottom_y >= 64 And bottom_y < 128 Then
+                rect = New Rectangle(0, i * 64, 64, 64)
+            Else
+                rect = New Rectangle(64, i * 64, 64, 64)
+            End If
+            rect_dest = New Rectangle(0, 0, 64, 64)
+            grIcon.DrawImage(PictureBox3.Image, rect_dest, rect, GraphicsUnit.Pixel)
+            grIcon.Dispose()
+
+            grIcon = System.Drawing.Graphics.FromImage(Img)
+            rect = New Rectangle(0, 0, 64, 64)
+            rect_dest = New Rectangle(icon_x, 64, 64, 64)
+            ' As for the scroll bar tiles, only the cut copy loses its key colour.
+            Img_Icon.MakeTransparent(Button13.BackColor)
+            grIcon.DrawImage(Img_Icon, rect_dest, rect, GraphicsUnit.Pixel)
+            grIcon.Dispose()
+
+            size = grTemp.MeasureString(icon_names(i), smallFont)
+            grTemp.DrawString(icon_names(i), smallFont, sb, icon_x + 32 - size.Width / 2, 130, stringFormat)
+        Next
+
+        grTemp.DrawString(DSLite_Skin_Editor_Str(language), medFont, sb, x, y, stringFormat)
+        size = grTemp.MeasureString(DateTime.Now.ToLongTimeString(), medFont)
+        grTemp.DrawString(DateTime.Now.ToLongTimeString(), medFont, sb, 255 - size.Width, y, stringFormat)
+        grTemp.Dispose()
+        PictureBox20.Image = CType(Img.Clone, Image)
+    End Sub
+
 End Class
