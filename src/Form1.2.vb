@@ -514,7 +514,7 @@ Partial Public Class Form1
         Dim size As SizeF
         For i = 0 To 2
             icon_x = 16 + i * 80
-            Img_Icon = New Drawing.Bitmap(64, 64, Imaging.PixelFormat.Format24bppRgb)
+            Img_Icon = New Drawing.Bitmap(64, 64, Imaging.PixelFormat.Format32bppArgb)
             grIcon = Drawing.Graphics.FromImage(Img_Icon)
             ' Row i of the sheet holds this icon: x 0 is its selected face, x 64 its unselected one.
             If bottom_x >= icon_x And bottom_x < icon_x + 64 And bottom_y >= 64 And bottom_y < 128 Then
