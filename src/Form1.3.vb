@@ -294,7 +294,7 @@ Partial Public Class Form1
             attribute.Value = "scrollbar.bmp"
             element1.Attributes.Append(attribute)
             attribute = xmlDoc.CreateAttribute("transparent-colour") 'transparent-colour
-            attribute.Value = "FF00FF"
+            attribute.Value = _ScrollBarTransparency
             element1.Attributes.Append(attribute)
             xmlDoc.DocumentElement.AppendChild(element1)
 
@@ -355,7 +355,7 @@ Partial Public Class Form1
 
             ' Only skin.xml is checked for an existing copy; the bitmap files below are written
             ' over without asking.
-            Dim PFile As New FileInfo(save_path & "\skin.xml")
+            Dim PFile As New FileInfo(Path.Combine(save_path, "skin.xml"))
             If PFile.Exists Then
                 If MessageBox.Show(do_you_want_to_overwrite_the_skin_str(language), _
                     Skin_Exists_str(language), MessageBoxButtons.OKCancel, MessageBoxIcon.Question, _
@@ -370,18 +370,18 @@ Partial Public Class Form1
 
             ' The XML is written first. If a later bitmap save throws, skin.xml and any bitmaps
             ' already saved stay in the folder.
-            xmlDoc.Save(save_path & "\skin.xml")
+            xmlDoc.Save(Path.Combine(save_path, "skin.xml"))
 
-            _TopImage.Save(save_path & "\top.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
-            _BottomImage.Save(save_path & "\bottom.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
+            _TopImage.Save(Path.Combine(save_path, "top.bmp"), System.Drawing.Imaging.ImageFormat.Bmp)
+            _BottomImage.Save(Path.Combine(save_path, "bottom.bmp"), System.Drawing.Imaging.ImageFormat.Bmp)
             ' The menu icon, cheat icon and scrollbar fields are refreshed from their picture
             ' boxes just before saving, so those files match what is on screen.
             _MenuIconImage = PictureBox3.Image
-            _MenuIconImage.Save(save_path & "\menu-icons.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
+            _MenuIconImage.Save(Path.Combine(save_path, "menu-icons.bmp"), System.Drawing.Imaging.ImageFormat.Bmp)
             _CheatIconImage = PictureBox16.Image
-            _CheatIconImage.Save(save_path & "\cheat-icons.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
+            _CheatIconImage.Save(Path.Combine(save_path, "cheat-icons.bmp"), System.Drawing.Imaging.ImageFormat.Bmp)
             _ScrollBarImage = PictureBox18.Image
-            _ScrollBarImage.Save(save_path & "\scrollbar.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
+            _ScrollBarImage.Save(Path.Combine(save_path, "scrollbar.bmp"), System.Drawing.Imaging.ImageFormat.Bmp)
 
             simulator_load = True
             TabControl1.Focus()

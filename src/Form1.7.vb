@@ -350,7 +350,7 @@ Partial Public Class Form1
                             bottom_y = 96
                             scroll_bottom_y = 0
                             sim_main_menu()
-                            PictureBox20.Image.Save(screen_folder & "\screen_shot_main.bmp")
+                            PictureBox20.Image.Save(IO.Path.Combine(screen_folder, "screen_shot_main.bmp"))
                         End If
                     Case 1
                         If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -361,7 +361,7 @@ Partial Public Class Form1
                             bottom_y = 96
                             scroll_bottom_y = 0
                             sim_view_rom()
-                            PictureBox20.Image.Save(screen_folder & "\screen_shot_rom.bmp")
+                            PictureBox20.Image.Save(IO.Path.Combine(screen_folder, "screen_shot_rom.bmp"))
                         End If
                     Case 2
                         If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -372,7 +372,7 @@ Partial Public Class Form1
                             bottom_y = 96
                             scroll_bottom_y = 0
                             sim_view_file()
-                            PictureBox20.Image.Save(screen_folder & "\screen_shot_file.bmp")
+                            PictureBox20.Image.Save(IO.Path.Combine(screen_folder, "screen_shot_file.bmp"))
                         End If
                     Case 3
                         If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -383,7 +383,7 @@ Partial Public Class Form1
                             bottom_y = 96
                             scroll_bottom_y = 0
                             sim_cheat_options()
-                            PictureBox20.Image.Save(screen_folder & "\screen_shot_cheat_options.bmp")
+                            PictureBox20.Image.Save(IO.Path.Combine(screen_folder, "screen_shot_cheat_options.bmp"))
                         End If
                     Case 4
                         If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -394,7 +394,7 @@ Partial Public Class Form1
                             bottom_y = 96
                             scroll_bottom_y = 0
                             sim_settings()
-                            PictureBox20.Image.Save(screen_folder & "\screen_shot_settings.bmp")
+                            PictureBox20.Image.Save(IO.Path.Combine(screen_folder, "screen_shot_settings.bmp"))
                         End If
                     Case 5
                         If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -407,7 +407,7 @@ Partial Public Class Form1
                             bottom_y = 95 + 23
                             scroll_bottom_y = 0
                             sim_enable_cheats()
-                            PictureBox20.Image.Save(screen_folder & "\screen_shot_enable_cheats.bmp")
+                            PictureBox20.Image.Save(IO.Path.Combine(screen_folder, "screen_shot_enable_cheats.bmp"))
                         End If
                 End Select
             Case 1
@@ -419,42 +419,42 @@ Partial Public Class Form1
                     bottom_y = 96
                     scroll_bottom_y = 0
                     sim_main_menu()
-                    PictureBox20.Image.Save(screen_folder & "\screen_shot_main.bmp")
+                    PictureBox20.Image.Save(IO.Path.Combine(screen_folder, "screen_shot_main.bmp"))
                     scroll_bar_y = 0
                     simulator_load = True
                     bottom_x = 45
                     bottom_y = 96
                     scroll_bottom_y = 0
                     sim_view_rom()
-                    PictureBox20.Image.Save(screen_folder & "\screen_shot_rom.bmp")
+                    PictureBox20.Image.Save(IO.Path.Combine(screen_folder, "screen_shot_rom.bmp"))
                     scroll_bar_y = 0
                     simulator_load = True
                     bottom_x = 45
                     bottom_y = 96
                     scroll_bottom_y = 0
                     sim_view_file()
-                    PictureBox20.Image.Save(screen_folder & "\screen_shot_file.bmp")
+                    PictureBox20.Image.Save(IO.Path.Combine(screen_folder, "screen_shot_file.bmp"))
                     scroll_bar_y = 0
                     simulator_load = True
                     bottom_x = 45
                     bottom_y = 96
                     scroll_bottom_y = 0
                     sim_cheat_options()
-                    PictureBox20.Image.Save(screen_folder & "\screen_shot_cheat_options.bmp")
+                    PictureBox20.Image.Save(IO.Path.Combine(screen_folder, "screen_shot_cheat_options.bmp"))
                     scroll_bar_y = 0
                     simulator_load = True
                     bottom_x = 45
                     bottom_y = 96
                     scroll_bottom_y = 0
                     sim_settings()
-                    PictureBox20.Image.Save(screen_folder & "\screen_shot_settings.bmp")
+                    PictureBox20.Image.Save(IO.Path.Combine(screen_folder, "screen_shot_settings.bmp"))
                     scroll_bar_y = 0
                     simulator_load = True
                     bottom_x = 91
                     bottom_y = 95 + 23
                     scroll_bottom_y = 0
                     sim_enable_cheats()
-                    PictureBox20.Image.Save(screen_folder & "\screen_shot_enable_cheats.bmp")
+                    PictureBox20.Image.Save(IO.Path.Combine(screen_folder, "screen_shot_enable_cheats.bmp"))
                 End If
             Case 2
                 If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -613,7 +613,7 @@ Partial Public Class Form1
                         destRect = New Rectangle(531, 405, 256, 192)
                         graphicsObj.DrawImage(startingBitmap, destRect, rect, GraphicsUnit.Pixel)
                         graphicsObj.Dispose()
-                        bmp.Save(screen_folder & "\screen_shot_collage.bmp")
+                        bmp.Save(IO.Path.Combine(screen_folder, "screen_shot_collage.bmp"))
 
                     End With
 

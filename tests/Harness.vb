@@ -40,20 +40,21 @@ Module Harness
     End Function
 
     ''' <summary>
-    ''' Runs click and hands the modal dialog it opens to answer, from a timer tick inside the
-    ''' dialog's own message loop.
+    ''' Runs click and hands each modal dialog it opens to the next of answers, from a timer tick
+    ''' inside that dialog's own message loop.
     ''' </summary>
-    Sub Answer(ByVal click As Action, ByVal answer As Action(Of Form))
+    Sub Answer(ByVal click As Action, ByVal ParamArray answers() As Action(Of Form))
+        Dim seen As New List(Of Form)
         Dim t As New Timer()
         t.Interval = 50
         AddHandler t.Tick, Sub()
                                Dim dialog As Form = Nothing
                                For Each open As Form In Application.OpenForms
-                                   If open.Modal Then dialog = open
+                                   If open.Modal AndAlso Not seen.Contains(open) Then dialog = open
                                Next
-                               If dialog IsNot Nothing Then
-                                   t.Stop()
-                                   answer(dialog)
+                               If dialog IsNot Nothing AndAlso seen.Count < answers.Length Then
+                                   seen.Add(dialog)
+                                   answers(seen.Count - 1)(dialog)
                                End If
                            End Sub
         t.Start()
@@ -67,5 +68,32 @@ Module Harness
     Sub Accept(ByVal dialog As Form)
         CType(dialog.AcceptButton, Button).PerformClick()
     End Sub
+
+    ''' <summary>
+    ''' Answers a message box with its Cancel button.
+    ''' </summary>
+    Sub Cancel(ByVal dialog As Form)
+        CType(dialog.CancelButton, Button).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Raises one of a control's events as Windows Forms does, through its protected On method.
+    ''' </summary>
+    Sub Raise(ByVal target As Control, ByVal name As String, ByVal args As EventArgs)
+        target.GetType().GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, _
+                                   Nothing, {args.GetType()}, Nothing).Invoke(target, {args})
+    End Sub
+
+    ''' <summary>
+    ''' Types text into a box and presses Enter there.
+    ''' </summary>
+    Sub Enter(ByVal box As TextBox, ByVal text As String)
+        box.Text = text
+        Raise(box, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+    End Sub
+
+    Function NewFolder() As String
+        Return IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+    End Function
 
 End Module
