@@ -15,6 +15,44 @@ Partial Public Class Form1
         _CheatIconImage = PictureBox16.Image
         _ScrollBarImage = PictureBox18.Image
 
+        'load icon Bitmap
+        sim_icon_array(0) = PictureBox32.Image
+        sim_icon_array(1) = PictureBox21.Image
+        sim_icon_array(2) = PictureBox22.Image
+        sim_icon_array(3) = PictureBox23.Image
+        sim_icon_array(4) = PictureBox24.Image
+        sim_icon_array(5) = PictureBox25.Image
+        sim_icon_array(6) = PictureBox26.Image
+        sim_icon_array(7) = PictureBox27.Image
+        sim_icon_array(8) = PictureBox28.Image
+        sim_icon_array(9) = PictureBox29.Image
+        sim_icon_array(10) = PictureBox30.Image
+        sim_icon_array(11) = PictureBox31.Image
+
+        apply_skin()
+
+        'change language
+        Dim tmp_language As String
+        ' The default "none" marks a first run with no stored choice, and Form2 is then shown
+        ' modally before the language is applied. A stored value that is not a whole number makes
+        ' Convert.ToInt32 throw.
+        tmp_language = GetSetting("DSLite Skin Editor", "Settings", "Language1.2", "none")
+        If tmp_language = "none" Then
+            Form2.ShowDialog()
+        Else
+            language = Convert.ToInt32(tmp_language)
+        End If
+        change_language()
+        ' language must be a valid ComboBox2 index, or this assignment throws.
+        ComboBox2.SelectedIndex = language
+    End Sub
+
+    ''' <summary>
+    ''' Sets the colour buttons, their text boxes and ComboBox1 from the colour globals, then cuts
+    ''' the tiles from the menu icon, cheat icon and scroll bar sheets. Form1_Load and Load Skin
+    ''' both call it.
+    ''' </summary>
+    Private Sub apply_skin()
         'setting color btn and textbox
         'menu icon
         TextBox11.Text = _MenuIconTransparency
@@ -52,20 +90,6 @@ Partial Public Class Form1
         ' value must parse and lie within the list's item range, or this assignment throws.
         ' Setting the index raises SelectedIndexChanged, which writes the same value back.
         ComboBox1.SelectedIndex = Long.Parse(_SelectionTransparency, Globalization.NumberStyles.Integer)
-
-        'load icon Bitmap
-        sim_icon_array(0) = PictureBox32.Image
-        sim_icon_array(1) = PictureBox21.Image
-        sim_icon_array(2) = PictureBox22.Image
-        sim_icon_array(3) = PictureBox23.Image
-        sim_icon_array(4) = PictureBox24.Image
-        sim_icon_array(5) = PictureBox25.Image
-        sim_icon_array(6) = PictureBox26.Image
-        sim_icon_array(7) = PictureBox27.Image
-        sim_icon_array(8) = PictureBox28.Image
-        sim_icon_array(9) = PictureBox29.Image
-        sim_icon_array(10) = PictureBox30.Image
-        sim_icon_array(11) = PictureBox31.Image
 
         ' The menu icon sheet is cut into six 64x64 tiles laid out two across and three down: tl
         ' (0,0), tr (64,0), ml (0,64), mr (64,64), bl (0,128), br (64,128). The sheet must be at
@@ -209,21 +233,6 @@ Partial Public Class Form1
         PictureBox17.Image = bit
         sb_bmp = bit
         g.Dispose()
-
-        'change language
-        Dim tmp_language As String
-        ' The default "none" marks a first run with no stored choice, and Form2 is then shown
-        ' modally before the language is applied. A stored value that is not a whole number makes
-        ' Convert.ToInt32 throw.
-        tmp_language = GetSetting("DSLite Skin Editor", "Settings", "Language1.2", "none")
-        If tmp_language = "none" Then
-            Form2.ShowDialog()
-        Else
-            language = Convert.ToInt32(tmp_language)
-        End If
-        change_language()
-        ' language must be a valid ComboBox2 index, or this assignment throws.
-        ComboBox2.SelectedIndex = language
     End Sub
 
 #End Region
@@ -388,6 +397,70 @@ Partial Public Class Form1
         End If
 
     End Sub
+
+#End Region
+
+#Region "Import Skin"
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+
+        If FolderBrowserDialog1.ShowDialog = DialogResult.OK Then
+
+            Dim load_path = FolderBrowserDialog1.SelectedPath
+
+            _Skin.Load(Path.Combine(load_path, "skin.xml"))
+            _SkinName = _Skin.GetElementsByTagName("skin-name")
+            _SkinAuthor = _Skin.GetElementsByTagName("skin-author")
+            _SkinVersion = _Skin.GetElementsByTagName("skin-version")
+            TextBox2.Text = _SkinName(0).InnerText
+            TextBox1.Text = _SkinAuthor(0).InnerText
+            TextBox3.Text = _SkinVersion(0).InnerText
+
+            ' A bitmap that is not in the folder is reported, and the image there is stays.
+            _Skintopbitmap = _Skin.GetElementsByTagName("top-bitmap")
+            _TopImage = load_skin_bitmap(load_path, _Skintopbitmap, The_top_bitmap_file_was_not_found_str, PictureBox1)
+            _Skinbottombitmap = _Skin.GetElementsByTagName("bottom-bitmap")
+            _BottomImage = load_skin_bitmap(load_path, _Skinbottombitmap, the_bottom_bitmap_file_was_not_found_str, PictureBox2)
+            _Skinmenubitmap = _Skin.GetElementsByTagName("menu-icon-bitmap")
+            _MenuIconImage = load_skin_bitmap(load_path, _Skinmenubitmap, the_menu_icon_bitmap_file_was_not_found_str, PictureBox3)
+            _Skincheatbitmap = _Skin.GetElementsByTagName("cheat-icon-bitmap")
+            _CheatIconImage = load_skin_bitmap(load_path, _Skincheatbitmap, the_cheat_icon_bitmap_file_was_not_found_str, PictureBox16)
+            _Skinscrollbitmap = _Skin.GetElementsByTagName("scrollbar-bitmap")
+            _ScrollBarImage = load_skin_bitmap(load_path, _Skinscrollbitmap, the_scrollbar_bitmap_file_was_not_found_str, PictureBox18)
+
+            _MenuIconTransparency = _Skinmenubitmap(0).Attributes("transparent-colour").Value
+            _CheatIconTransparency = _Skincheatbitmap(0).Attributes("transparent-colour").Value
+            _ScrollBarTransparency = _Skinscrollbitmap(0).Attributes("transparent-colour").Value
+            _WindowFillColor = _Skin.SelectSingleNode("/skin/window-fill/@colour").Value
+            _ButtonFillColor = _Skin.SelectSingleNode("/skin/button-fill/@colour").Value
+            _WindowBorderColor = _Skin.SelectSingleNode("/skin/window-border/@colour").Value
+            _TextListColor = _Skin.SelectSingleNode("/skin/text-list/@colour").Value
+            _TextWindowColor = _Skin.SelectSingleNode("/skin/text-window/@colour").Value
+            _TextStatusColor = _Skin.SelectSingleNode("/skin/text-status/@colour").Value
+            _SelectionColor = _Skin.SelectSingleNode("/skin/selection/@colour").Value
+            _SelectionTransparency = _Skin.SelectSingleNode("/skin/selection/@transparency").Value
+            apply_skin()
+
+            simulator_load = True
+            TabControl1.Focus()
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Loads the bitmap that the file attribute of the node names from the skin folder into box,
+    ''' copied into a bitmap the editor can draw on. When the file is not there, shows not_found_str
+    ''' and leaves box as it is. Returns the image box then holds.
+    ''' </summary>
+    Private Function load_skin_bitmap(ByVal load_path As String, ByVal node As XmlNodeList, ByVal not_found_str() As String, ByVal box As PictureBox) As Bitmap
+        Dim bmp_file As String = Path.Combine(load_path, node(0).Attributes("file").Value)
+        If File.Exists(bmp_file) Then
+            box.Image = New Bitmap(GetImageFromFile(bmp_file))
+        Else
+            MessageBox.Show(not_found_str(language), Error_str(language), MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+        Return box.Image
+    End Function
 
 #End Region
 
