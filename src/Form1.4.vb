@@ -150,6 +150,43 @@ Partial Public Class Form1
         End If
     End Sub
 
+    ''' <summary>
+    ''' Asks for a picture and stretches it to a new 256x192 screen bitmap; returns Nothing when the
+    ''' dialog is cancelled.
+    ''' </summary>
+    Private Function load_background() As Bitmap
+        OpenFileDialog1.FileName = ""
+        OpenFileDialog1.Filter = _filter_all_images
+        If (OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
+            Dim interimImg As Image = GetImageFromFile(OpenFileDialog1.FileName)
+            Dim interim_bmp As New Bitmap(256, 192, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+            Dim g As Graphics = Graphics.FromImage(interim_bmp)
+            g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+            g.DrawImage(interimImg, 0, 0, 256, 192)
+            g.Dispose()
+            Return interim_bmp
+        End If
+        Return Nothing
+    End Function
+
+    Private Sub Button2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
+        Dim bmp As Bitmap = load_background()
+        If bmp IsNot Nothing Then
+            PictureBox1.Image = bmp
+            _TopImage = bmp
+            simulator_load = True
+        End If
+    End Sub
+
+    Private Sub Button3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button3.Click
+        Dim bmp As Bitmap = load_background()
+        If bmp IsNot Nothing Then
+            PictureBox2.Image = bmp
+            _BottomImage = bmp
+            simulator_load = True
+        End If
+    End Sub
+
     Private Sub Button13_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button13.Click
         ' The dialog opens on the current swatch colour, and Cancel leaves the colour and the
         ' string unchanged.

@@ -92,6 +92,52 @@ Module Harness
         Raise(box, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
     End Sub
 
+    ''' <summary>
+    ''' Answers a file dialog with file, typed into its empty file-name box.
+    ''' </summary>
+    Function Choose(ByVal file As String) As Action(Of Form)
+        Return Sub(dialog)
+                   FileNameBox(dialog).Text = file
+                   Accept(dialog)
+               End Sub
+    End Function
+
+    Private Function FileNameBox(ByVal parent As Control) As ComboBox
+        For Each c As Control In parent.Controls
+            If TypeOf c Is ComboBox AndAlso c.Text = "" Then Return CType(c, ComboBox)
+            Dim found As ComboBox = FileNameBox(c)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Writes a picture of one colour into a new folder and returns its path.
+    ''' </summary>
+    Function Picture(ByVal colour As Color, ByVal width As Integer, ByVal height As Integer, ByVal format As Imaging.ImageFormat, ByVal name As String) As String
+        Dim file As String = IO.Path.Combine(NewFolder(), name)
+        Using bmp As New Bitmap(width, height)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(colour)
+            End Using
+            bmp.Save(file, format)
+        End Using
+        Return file
+    End Function
+
+    ''' <summary>
+    ''' Waits for Timer1 to draw the next tester frame.
+    ''' </summary>
+    Function NextFrame(ByVal f As Form1) As Bitmap
+        f.PictureBox20.Image = Nothing
+        Dim until As Date = Date.Now.AddSeconds(5)
+        While f.PictureBox20.Image Is Nothing AndAlso Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        Return CType(f.PictureBox20.Image, Bitmap)
+    End Function
+
     Function NewFolder() As String
         Return IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
     End Function
