@@ -130,7 +130,7 @@ Partial Public Class Form1
             g_5.DrawImage(b, rect_Img, rect_BMP, GraphicsUnit.Pixel)
 
             PictureBox8.Image = interim_bmp_5
-            br_bmp = interim_bmp_5
+            bl_bmp = interim_bmp_5
             'Making BR button
 
 
@@ -145,7 +145,7 @@ Partial Public Class Form1
             g_6.DrawImage(b, rect_Img, rect_BMP, GraphicsUnit.Pixel)
 
             PictureBox9.Image = interim_bmp_6
-            bl_bmp = interim_bmp_6
+            br_bmp = interim_bmp_6
 
         End If
     End Sub

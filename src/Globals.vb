@@ -163,7 +163,7 @@ Public Module Globals
     Public Menu_Bitmap_Str() As String = {"Menu Bitmap", "Menu Bitmap", "菜单图标位图", "Menu bitmap", _
                                           "メニュービットマップ"}
     Public Unselected_Str() As String = {"Unselected", "Tidak Terpilih", "取消选择", "Hindi Napili", "選択されていない物"}
-    Public Selected_Str() As String = {"Selected", "Terpilih", "选择", "Mga Napili", "Tranparent na Kulay", _
+    Public Selected_Str() As String = {"Selected", "Terpilih", "选择", "Mga Napili", _
                                        "選択されている物"}
     Public Transparent_Colour_Str() As String = {"Transparent Colour", "Warna Transparan", "透明色", _
                                                  "Ikarga ang Menu Bitmap", "透明な色"}

@@ -63,10 +63,14 @@ Module Harness
     End Sub
 
     ''' <summary>
-    ''' Accepts the dialog, as its OK button does.
+    ''' Accepts the dialog with its OK button.
     ''' </summary>
     Sub Accept(ByVal dialog As Form)
-        CType(dialog.AcceptButton, Button).PerformClick()
+        If dialog.AcceptButton IsNot Nothing Then
+            CType(dialog.AcceptButton, Button).PerformClick()
+        Else
+            dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+        End If
     End Sub
 
     ''' <summary>
@@ -112,16 +116,22 @@ Module Harness
     End Function
 
     ''' <summary>
-    ''' Writes a picture of one colour into a new folder and returns its path.
+    ''' A bitmap of one colour.
     ''' </summary>
-    Function Picture(ByVal colour As Color, ByVal width As Integer, ByVal height As Integer, ByVal format As Imaging.ImageFormat, ByVal name As String) As String
-        Dim file As String = IO.Path.Combine(NewFolder(), name)
-        Using bmp As New Bitmap(width, height)
-            Using g As Graphics = Graphics.FromImage(bmp)
-                g.Clear(colour)
-            End Using
-            bmp.Save(file, format)
+    Function Filled(ByVal colour As Color, ByVal width As Integer, ByVal height As Integer) As Bitmap
+        Dim bmp As New Bitmap(width, height)
+        Using g As Graphics = Graphics.FromImage(bmp)
+            g.Clear(colour)
         End Using
+        Return bmp
+    End Function
+
+    ''' <summary>
+    ''' Writes the picture into a new folder and returns its path.
+    ''' </summary>
+    Function Picture(ByVal bmp As Bitmap, ByVal format As Imaging.ImageFormat, ByVal name As String) As String
+        Dim file As String = IO.Path.Combine(NewFolder(), name)
+        bmp.Save(file, format)
         Return file
     End Function
 

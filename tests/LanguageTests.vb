@@ -28,6 +28,7 @@ Public Class LanguageTests
         Dim f As Form1 = StartForm(0)
         f.ComboBox2.SelectedIndex = 4
         Assert.Equal("スキンの読み込み。", f.Button1.Text)
+        Assert.Equal("選択されている物", f.Label14.Text)
         Assert.Equal("4", GetSetting("DSLite Skin Editor", "Settings", "Language1.2", "none"))
         f.Close()
     End Sub

@@ -2,14 +2,6 @@ Imports System.IO
 
 Public Class LoadTests
 
-    Private Shared Function Filled(ByVal colour As Color, ByVal width As Integer, ByVal height As Integer) As Bitmap
-        Dim bmp As New Bitmap(width, height)
-        Using g As Graphics = Graphics.FromImage(bmp)
-            g.Clear(colour)
-        End Using
-        Return bmp
-    End Function
-
     ''' <summary>
     ''' Saves a skin whose colours, texts and pictures all differ from the defaults.
     ''' </summary>

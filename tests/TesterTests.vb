@@ -2,18 +2,10 @@ Imports System.Drawing.Imaging
 
 Public Class TesterTests
 
-    Private Shared Function Filled(ByVal width As Integer, ByVal height As Integer, ByVal colour As Color) As Bitmap
-        Dim bmp As New Bitmap(width, height, PixelFormat.Format24bppRgb)
-        Using g As Graphics = Graphics.FromImage(bmp)
-            g.Clear(colour)
-        End Using
-        Return bmp
-    End Function
-
     <Fact>
     Public Sub Main_menu_shows_the_selected_face_under_the_pointer()
         Dim f As Form1 = StartForm()
-        Dim sheet As Bitmap = Filled(128, 192, Color.Blue)
+        Dim sheet As Bitmap = Filled(Color.Blue, 128, 192)
         Using g As Graphics = Graphics.FromImage(sheet)
             g.FillRectangle(Brushes.Red, 0, 0, 64, 192)
             For row As Integer = 0 To 2
@@ -22,7 +14,7 @@ Public Class TesterTests
             Next
         End Using
         f.PictureBox3.Image = sheet
-        f.PictureBox2.Image = Filled(256, 192, Color.Lime)
+        f.PictureBox2.Image = Filled(Color.Lime, 256, 192)
 
         bottom_x = 45
         bottom_y = 96
