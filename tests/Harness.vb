@@ -36,6 +36,8 @@ Module Harness
         shot_mode = 0
         scroll_bar_y = 0
         scroll_bar_move = False
+        simulator_on = True
+        Cursor.Position = Point.Empty
         Return New Form1()
     End Function
 
@@ -139,13 +141,44 @@ Module Harness
     ''' Waits for Timer1 to draw the next tester frame.
     ''' </summary>
     Function NextFrame(ByVal f As Form1) As Bitmap
-        f.PictureBox20.Image = Nothing
+        Dim shown As Image = f.PictureBox20.Image
         Dim until As Date = Date.Now.AddSeconds(5)
-        While f.PictureBox20.Image Is Nothing AndAlso Date.Now < until
+        While f.PictureBox20.Image Is shown AndAlso Date.Now < until
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         End While
         Return CType(f.PictureBox20.Image, Bitmap)
+    End Function
+
+    ''' <summary>
+    ''' Sets a colour through its swatch button's dialog, then through its text box with Enter after
+    ''' a refused non-hex key, and checks that each reaches the global that stored reads.
+    ''' </summary>
+    Sub ChooseColour(ByVal f As Form1, ByVal swatch As Button, ByVal box As TextBox, ByVal stored As Func(Of String))
+        Answer(Sub() swatch.PerformClick(), Sub(dialog)
+                                                f.ColorDialog1.Color = Color.FromArgb(1, 2, 3)
+                                                Accept(dialog)
+                                            End Sub)
+        Assert.Equal("010203", stored())
+        Assert.Equal("010203", box.Text)
+        Dim typed As New KeyPressEventArgs("g"c)
+        Raise(box, "OnKeyPress", typed)
+        Assert.True(typed.Handled)
+        Enter(box, "a0b0c0")
+        Assert.Equal("A0B0C0", stored())
+        Assert.Equal(Color.FromArgb(&HA0, &HB0, &HC0).ToArgb, swatch.BackColor.ToArgb)
+    End Sub
+
+    ''' <summary>
+    ''' Puts the pointer over a point of box and raises the mouse event there.
+    ''' </summary>
+    Sub Mouse(ByVal box As Control, ByVal name As String, ByVal x As Integer, ByVal y As Integer, ByVal held As MouseButtons)
+        Cursor.Position = box.PointToScreen(New Point(x, y))
+        Raise(box, name, New MouseEventArgs(held, 1, x, y, 0))
+    End Sub
+
+    Function At(ByVal box As PictureBox, ByVal x As Integer, ByVal y As Integer) As Integer
+        Return CType(box.Image, Bitmap).GetPixel(x, y).ToArgb
     End Function
 
     Function NewFolder() As String

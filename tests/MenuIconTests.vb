@@ -28,10 +28,6 @@ Public Class MenuIconTests
         Return Picture(bmp, ImageFormat.Png, "half.png")
     End Function
 
-    Private Shared Function At(ByVal box As PictureBox, ByVal x As Integer, ByVal y As Integer) As Integer
-        Return CType(box.Image, Bitmap).GetPixel(x, y).ToArgb
-    End Function
-
     <Fact>
     Public Sub Load_menu_bitmap_cuts_the_sheet_and_a_tile_click_replaces_its_cell()
         Dim f As Form1 = StartForm()
@@ -77,23 +73,10 @@ Public Class MenuIconTests
     Public Sub Transparent_colour_comes_from_the_dialog_the_box_or_a_pick()
         Dim f As Form1 = StartForm()
         f.TabControl1.SelectedTab = f.TabPage2
-        Answer(Sub() f.Button13.PerformClick(), Sub(dialog)
-                                                    f.ColorDialog1.Color = Color.FromArgb(1, 2, 3)
-                                                    Accept(dialog)
-                                                End Sub)
-        Assert.Equal("010203", _MenuIconTransparency)
-        Assert.Equal("010203", f.TextBox11.Text)
-
-        Dim typed As New KeyPressEventArgs("g"c)
-        Raise(f.TextBox11, "OnKeyPress", typed)
-        Assert.True(typed.Handled)
-        Enter(f.TextBox11, "a0b0c0")
-        Assert.Equal("A0B0C0", _MenuIconTransparency)
-        Assert.Equal(Color.FromArgb(&HA0, &HB0, &HC0).ToArgb, f.Button13.BackColor.ToArgb)
+        ChooseColour(f, f.Button13, f.TextBox11, Function() _MenuIconTransparency)
 
         Answer(Sub() f.Button12.PerformClick(), Choose(Sheet(64)))
-        Cursor.Position = f.PictureBox3.PointToScreen(New Point(100, 160))
-        Raise(f.PictureBox3, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 100, 160, 0))
+        Mouse(f.PictureBox3, "OnMouseUp", 100, 160, MouseButtons.Left)
         Assert.Equal("FFA500", _MenuIconTransparency)
         Assert.Equal("FFA500", f.TextBox11.Text)
         f.Close()
