@@ -1,6 +1,7 @@
 Imports System.Drawing.Imaging
 Imports System.IO
 
+<Collection("Settings")>
 Public Class BackgroundTests
 
     <Fact>

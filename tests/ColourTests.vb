@@ -1,3 +1,4 @@
+<Collection("Settings")>
 Public Class ColourTests
 
     <Fact>

@@ -1,6 +1,29 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
+''' Puts the program's language setting back as the tests found it after the last one.
+''' </summary>
+Public Class SavedLanguage
+    Implements IDisposable
+
+    Private ReadOnly found As String = GetSetting("DSLite Skin Editor", "Settings", "Language1.2", "none")
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If found = "none" Then
+            DeleteSetting("DSLite Skin Editor")
+        Else
+            SaveSetting("DSLite Skin Editor", "Settings", "Language1.2", found)
+        End If
+    End Sub
+
+End Class
+
+<CollectionDefinition("Settings")>
+Public Class SettingsCollection
+    Implements ICollectionFixture(Of SavedLanguage)
+End Class
+
+''' <summary>
 ''' Starts Form1 as the program does and answers the modal dialogs that its handlers open.
 ''' </summary>
 Module Harness

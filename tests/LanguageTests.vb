@@ -1,7 +1,10 @@
+<Collection("Settings")>
 Public Class LanguageTests
 
     <Fact>
     Public Sub First_start_asks_for_the_language_and_a_second_does_not()
+        ' DeleteSetting refuses a section that is not there.
+        SaveSetting("DSLite Skin Editor", "Settings", "Language1.2", "0")
         DeleteSetting("DSLite Skin Editor", "Settings")
         Dim f As Form1 = NewForm()
         Dim asked As Form = Nothing

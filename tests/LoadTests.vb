@@ -1,5 +1,6 @@
 Imports System.IO
 
+<Collection("Settings")>
 Public Class LoadTests
 
     ''' <summary>

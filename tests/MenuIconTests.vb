@@ -1,5 +1,6 @@
 Imports System.Drawing.Imaging
 
+<Collection("Settings")>
 Public Class MenuIconTests
 
     Private Shared ReadOnly Cells() As Color = {Color.Red, Color.Lime, Color.Blue, Color.Yellow, Color.Cyan, Color.Orange}

@@ -1,5 +1,6 @@
 Imports System.IO
 
+<Collection("Settings")>
 Public Class SaveTests
 
     Private Shared ReadOnly SkinFiles() As String = {"bottom.bmp", "cheat-icons.bmp", "menu-icons.bmp", "scrollbar.bmp", "skin.xml", "top.bmp"}

@@ -1,5 +1,6 @@
 Imports System.Drawing.Imaging
 
+<Collection("Settings")>
 Public Class ScrollBarTests
 
     ''' <summary>
