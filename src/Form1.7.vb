@@ -622,7 +622,12 @@ Partial Public Class Form1
     End Sub
 #End Region
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        System.Diagnostics.Process.Start("http://www.cartridge-site.example")
+        ' Mono on Linux no longer hands an address to the desktop's opener; xdg-open does.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            System.Diagnostics.Process.Start("xdg-open", "http://www.cartridge-site.example")
+        Else
+            System.Diagnostics.Process.Start("http://www.cartridge-site.example")
+        End If
         TabControl1.Focus()
     End Sub
 
