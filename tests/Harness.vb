@@ -165,13 +165,20 @@ Module Harness
     ''' </summary>
     Function NextFrame(ByVal f As Form1) As Bitmap
         Dim shown As Image = f.PictureBox20.Image
-        Dim until As Date = Date.Now.AddSeconds(5)
-        While f.PictureBox20.Image Is shown AndAlso Date.Now < until
+        WaitFor(Function() f.PictureBox20.Image IsNot shown, 5)
+        Return CType(f.PictureBox20.Image, Bitmap)
+    End Function
+
+    ''' <summary>
+    ''' Runs the message loop until done holds or the seconds have passed.
+    ''' </summary>
+    Sub WaitFor(ByVal done As Func(Of Boolean), ByVal seconds As Integer)
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        While Not done() AndAlso Date.Now < until
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         End While
-        Return CType(f.PictureBox20.Image, Bitmap)
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Sets a colour through its swatch button's dialog, then through its text box with Enter after

@@ -10,11 +10,7 @@ Public Class LinkTests
         Environment.SetEnvironmentVariable("BROWSER", "sh " & script)
         Dim f As Form1 = StartForm()
         Raise(f.LinkLabel1, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(f.LinkLabel1.Links(0)))
-        Dim until As Date = Date.Now.AddSeconds(10)
-        While Not IO.File.Exists(got) AndAlso Date.Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(50)
-        End While
+        WaitFor(Function() IO.File.Exists(got), 10)
         Assert.Equal("http://www.cartridge-site.example", IO.File.ReadAllText(got).Trim())
         Assert.True(f.Visible)
         f.Close()
