@@ -166,7 +166,7 @@ Public Module Globals
     Public Selected_Str() As String = {"Selected", "Terpilih", "选择", "Mga Napili", _
                                        "選択されている物"}
     Public Transparent_Colour_Str() As String = {"Transparent Colour", "Warna Transparan", "透明色", _
-                                                 "Ikarga ang Menu Bitmap", "透明な色"}
+                                                 "Transparent na Kulay", "透明な色"}
     Public Load_Menu_Bitmap_Str() As String = {"Load Menu Bitmap", "Masukkan Menu Bitmap", "载入菜单位图", _
                                                "Ikarga ang Menu Bitmap", "メニュービットマップの読み込み"}
     Public Cheat_Icons_Str() As String = {"Cheat Icons", "Ikon Cheat", "金手指图标", "Mga pandaya na Icons",  _
@@ -214,7 +214,7 @@ Public Module Globals
     Public Cheat_Group_3_Str() As String = {"Cheat Group 3", "Grup Cheat 3", "金手指组 3", "Pandaya grupo 3", _
                                             "チートグループ３"}
     Public Cheat_3_Str() As String = {"Cheat 3", "Cheat 3", "金手指码 3", "Pandaya 3", "チート３"}
-    Public with_2_lines_Str() As String = {"with 2 lines", "Cheat 3", "金手指码 3", "May 2 guhit", "２つの線と一緒に"}
+    Public with_2_lines_Str() As String = {"with 2 lines", "dengan 2 baris", "有 2 行", "May 2 guhit", "２つの線と一緒に"}
     Public Enhanced_Mode_Enabled_Str() As String = {"Enhanced Mode: Enabled", "Mode Tambahan : Aktifkan", _
                                                     "增强模式：启动", "Enhanced mode: on", "精度向上モード:有効です。"}
     Public Cheat_Codes_Disabled_Str() As String = {"Cheat Codes: Disabled", "Kode Cheat : Non Aktif", _
