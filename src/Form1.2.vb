@@ -90,6 +90,7 @@ Partial Public Class Form1
         grTemp.Dispose()
 
         PictureBox20.Image = CType(Img.Clone, Image)
+        Img.Dispose()
     End Sub
     ''' <summary>
     ''' Renders the ROM list with the cheat prompt on top. Each call builds a new 256×192 image and

@@ -564,6 +564,7 @@ Partial Public Class Form1
             _CheatIconTransparency = bmp_hextc
             Me.TextBox12.Text = bmp_hextc
         End If
+        bmp_Store.Dispose()
     End Sub
 
     Private Sub PictureBox15_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox15.MouseEnter

@@ -389,6 +389,7 @@ Partial Public Class Form1
         g.Dispose()
         ' PictureBox20 receives a clone, so it holds its own bitmap apart from img.
         PictureBox20.Image = img.Clone()
+        img.Dispose()
 
     End Sub
 
