@@ -295,12 +295,12 @@ Partial Public Class Form1
             ' The tile box shows the new picture alone, without the old tile behind it. Where the
             ' picture has transparent parts, this can differ from what lands in the menu image.
             PictureBox4.Image = interim_bmp.Clone
-            Dim tlbmp As Bitmap
+            Dim tile_bmp As Bitmap
             ' Needs tl_bmp, which Button12_Click sets; if it is Nothing, Clone throws. This
             ' handler never updates tl_bmp, so every replacement is blended over the tile cut at
             ' load, not over the previous replacement.
-            tlbmp = CType(tl_bmp.Clone, Bitmap)
-            g = Graphics.FromImage(tlbmp)
+            tile_bmp = CType(tl_bmp.Clone, Bitmap)
+            g = Graphics.FromImage(tile_bmp)
             g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic 'mode
             ' Drawing the new picture over the old tile lets the old pixels show through wherever
             ' the new picture is transparent. An opaque picture hides the old tile entirely.
@@ -315,7 +315,7 @@ Partial Public Class Form1
             ' made on load; an image in an indexed pixel format would throw here.
             b = CType(PictureBox3.Image, Bitmap)
 
-            interim_bmp_1 = New Bitmap(tlbmp)
+            interim_bmp_1 = New Bitmap(tile_bmp)
             b = CType(PictureBox3.Image, Bitmap)
             g_1 = Graphics.FromImage(b)
             rect_BMP = New Rectangle(0, 0, 64, 64)
@@ -361,10 +361,10 @@ Partial Public Class Form1
             g.DrawImage(interimImg, 0, 0, 64, 64) 'sd img
             g.Dispose()
             PictureBox5.Image = interim_bmp.Clone
-            Dim tlbmp As Bitmap
+            Dim tile_bmp As Bitmap
             ' Needs tr_bmp set by Button12_Click; the clone keeps tr_bmp itself unchanged.
-            tlbmp = CType(tr_bmp.Clone, Bitmap)
-            g = Graphics.FromImage(tlbmp)
+            tile_bmp = CType(tr_bmp.Clone, Bitmap)
+            g = Graphics.FromImage(tile_bmp)
             g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic 'mode
             g.DrawImage(interimImg, 0, 0, 64, 64) 'sd img
             g.Dispose()
@@ -374,7 +374,7 @@ Partial Public Class Form1
 
             b = CType(PictureBox3.Image, Bitmap)
 
-            interim_bmp_1 = New Bitmap(tlbmp)
+            interim_bmp_1 = New Bitmap(tile_bmp)
             b = CType(PictureBox3.Image, Bitmap)
             g_1 = Graphics.FromImage(b)
             rect_BMP = New Rectangle(0, 0, 64, 64)
@@ -418,9 +418,9 @@ Partial Public Class Form1
             g.DrawImage(interimImg, 0, 0, 64, 64) 'sd img
             g.Dispose()
             PictureBox7.Image = interim_bmp.Clone
-            Dim tlbmp As Bitmap
-            tlbmp = CType(mr_bmp.Clone, Bitmap)
-            g = Graphics.FromImage(tlbmp)
+            Dim tile_bmp As Bitmap
+            tile_bmp = CType(mr_bmp.Clone, Bitmap)
+            g = Graphics.FromImage(tile_bmp)
             g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic 'mode
             g.DrawImage(interimImg, 0, 0, 64, 64) 'sd img
             g.Dispose()
@@ -430,7 +430,7 @@ Partial Public Class Form1
 
             b = CType(PictureBox3.Image, Bitmap)
 
-            interim_bmp_1 = New Bitmap(tlbmp)
+            interim_bmp_1 = New Bitmap(tile_bmp)
             b = CType(PictureBox3.Image, Bitmap)
             g_1 = Graphics.FromImage(b)
             rect_BMP = New Rectangle(0, 0, 64, 64)
@@ -474,9 +474,9 @@ Partial Public Class Form1
             g.DrawImage(interimImg, 0, 0, 64, 64) 'sd img
             g.Dispose()
             PictureBox9.Image = interim_bmp.Clone
-            Dim tlbmp As Bitmap
-            tlbmp = CType(br_bmp.Clone, Bitmap)
-            g = Graphics.FromImage(tlbmp)
+            Dim tile_bmp As Bitmap
+            tile_bmp = CType(br_bmp.Clone, Bitmap)
+            g = Graphics.FromImage(tile_bmp)
             g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic 'mode
             g.DrawImage(interimImg, 0, 0, 64, 64) 'sd img
             g.Dispose()
@@ -486,7 +486,7 @@ Partial Public Class Form1
 
             b = CType(PictureBox3.Image, Bitmap)
 
-            interim_bmp_1 = New Bitmap(tlbmp)
+            interim_bmp_1 = New Bitmap(tile_bmp)
             b = CType(PictureBox3.Image, Bitmap)
             g_1 = Graphics.FromImage(b)
             rect_BMP = New Rectangle(0, 0, 64, 64)
@@ -530,9 +530,9 @@ Partial Public Class Form1
             g.DrawImage(interimImg, 0, 0, 64, 64) 'sd img
             g.Dispose()
             PictureBox8.Image = interim_bmp.Clone
-            Dim tlbmp As Bitmap
-            tlbmp = CType(bl_bmp.Clone, Bitmap)
-            g = Graphics.FromImage(tlbmp)
+            Dim tile_bmp As Bitmap
+            tile_bmp = CType(bl_bmp.Clone, Bitmap)
+            g = Graphics.FromImage(tile_bmp)
             g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic 'mode
             g.DrawImage(interimImg, 0, 0, 64, 64) 'sd img
             g.Dispose()
@@ -542,7 +542,7 @@ Partial Public Class Form1
 
             b = CType(PictureBox3.Image, Bitmap)
 
-            interim_bmp_1 = New Bitmap(tlbmp)
+            interim_bmp_1 = New Bitmap(tile_bmp)
             b = CType(PictureBox3.Image, Bitmap)
             g_1 = Graphics.FromImage(b)
             rect_BMP = New Rectangle(0, 0, 64, 64)
@@ -585,9 +585,9 @@ Partial Public Class Form1
             g.DrawImage(interimImg, 0, 0, 64, 64) 'sd img
             g.Dispose()
             PictureBox6.Image = interim_bmp.Clone
-            Dim tlbmp As Bitmap
-            tlbmp = CType(ml_bmp.Clone, Bitmap)
-            g = Graphics.FromImage(tlbmp)
+            Dim tile_bmp As Bitmap
+            tile_bmp = CType(ml_bmp.Clone, Bitmap)
+            g = Graphics.FromImage(tile_bmp)
             g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic 'mode
             g.DrawImage(interimImg, 0, 0, 64, 64) 'sd img
             g.Dispose()
@@ -597,7 +597,7 @@ Partial Public Class Form1
 
             b = CType(PictureBox3.Image, Bitmap)
 
-            interim_bmp_1 = New Bitmap(tlbmp)
+            interim_bmp_1 = New Bitmap(tile_bmp)
             b = CType(PictureBox3.Image, Bitmap)
             g_1 = Graphics.FromImage(b)
             rect_BMP = New Rectangle(0, 0, 64, 64)

@@ -32,15 +32,14 @@ Partial Public Class Form1
             ' handlers draw into PictureBox16.Image in place, so they change _CheatIconImage too.
             _CheatIconImage = CType(san_bmp.Clone(), Bitmap)
             PictureBox16.Image = _CheatIconImage
-            ' In each block below, destRect is the source region in the icon and destRect2 is the
-            ' target in the tile, because DrawImage takes the destination before the source. Tile
-            ' origins: tl 0,0; tr 16,0; ml 0,16; mr 16,16; bl 0,32; br 16,32.
+            ' In each block below, srcRect is the region cut from the icon and destRect the target
+            ' in the tile. Tile origins: tl 0,0; tr 16,0; ml 0,16; mr 16,16; bl 0,32; br 16,32.
             Dim obmp As New Bitmap(PictureBox16.Image)
             Dim destbmp As Bitmap = New Bitmap(16, 16, Imaging.PixelFormat.Format24bppRgb)
             Dim gr_dest As Graphics = Graphics.FromImage(destbmp)
+            Dim srcRect As New Rectangle(0, 0, 16, 16)
             Dim destRect As New Rectangle(0, 0, 16, 16)
-            Dim destRect2 As New Rectangle(0, 0, 16, 16)
-            gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+            gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
             PictureBox10.Image = destbmp
             ' The tile field and the preview box share this bitmap. The tile handlers use the
             ' field only as the base under a newly loaded picture and never write it back, so a
@@ -50,45 +49,45 @@ Partial Public Class Form1
             obmp = New Bitmap(PictureBox16.Image)
             destbmp = New Bitmap(16, 16, Imaging.PixelFormat.Format24bppRgb)
             gr_dest = Graphics.FromImage(destbmp)
-            destRect = New Rectangle(16, 0, 16, 16)
-            destRect2 = New Rectangle(0, 0, 16, 16)
-            gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+            srcRect = New Rectangle(16, 0, 16, 16)
+            destRect = New Rectangle(0, 0, 16, 16)
+            gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
             PictureBox11.Image = destbmp
             chtr_bmp = destbmp
             gr_dest.Dispose()
             obmp = New Bitmap(PictureBox16.Image)
             destbmp = New Bitmap(16, 16, Imaging.PixelFormat.Format24bppRgb)
             gr_dest = Graphics.FromImage(destbmp)
-            destRect = New Rectangle(0, 16, 16, 16)
-            destRect2 = New Rectangle(0, 0, 16, 16)
-            gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+            srcRect = New Rectangle(0, 16, 16, 16)
+            destRect = New Rectangle(0, 0, 16, 16)
+            gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
             PictureBox12.Image = destbmp
             chml_bmp = destbmp
             gr_dest.Dispose()
             obmp = New Bitmap(PictureBox16.Image)
             destbmp = New Bitmap(16, 16, Imaging.PixelFormat.Format24bppRgb)
             gr_dest = Graphics.FromImage(destbmp)
-            destRect = New Rectangle(16, 16, 16, 16)
-            destRect2 = New Rectangle(0, 0, 16, 16)
-            gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+            srcRect = New Rectangle(16, 16, 16, 16)
+            destRect = New Rectangle(0, 0, 16, 16)
+            gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
             PictureBox13.Image = destbmp
             chmr_bmp = destbmp
             gr_dest.Dispose()
             obmp = New Bitmap(PictureBox16.Image)
             destbmp = New Bitmap(16, 16, Imaging.PixelFormat.Format24bppRgb)
             gr_dest = Graphics.FromImage(destbmp)
-            destRect = New Rectangle(0, 32, 16, 16)
-            destRect2 = New Rectangle(0, 0, 16, 16)
-            gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+            srcRect = New Rectangle(0, 32, 16, 16)
+            destRect = New Rectangle(0, 0, 16, 16)
+            gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
             PictureBox14.Image = destbmp
             chbl_bmp = destbmp
             gr_dest.Dispose()
             obmp = New Bitmap(PictureBox16.Image)
             destbmp = New Bitmap(16, 16, Imaging.PixelFormat.Format24bppRgb)
             gr_dest = Graphics.FromImage(destbmp)
-            destRect = New Rectangle(16, 32, 16, 16)
-            destRect2 = New Rectangle(0, 0, 16, 16)
-            gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+            srcRect = New Rectangle(16, 32, 16, 16)
+            destRect = New Rectangle(0, 0, 16, 16)
+            gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
             PictureBox15.Image = destbmp
             chbr_bmp = destbmp
             gr_dest.Dispose()
@@ -123,9 +122,9 @@ Partial Public Class Form1
         Dim obmp As New Bitmap(PictureBox16.Image)
         Dim destbmp As Bitmap = New Bitmap(16, 16, Imaging.PixelFormat.Format24bppRgb)
         Dim gr_dest As Graphics = Graphics.FromImage(destbmp)
+        Dim srcRect As New Rectangle(0, 0, 16, 16)
         Dim destRect As New Rectangle(0, 0, 16, 16)
-        Dim destRect2 As New Rectangle(0, 0, 16, 16)
-        gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+        gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
 
         ' Unlike the load path, the preview boxes keep their pictures here; only the tile fields
         ' become solid.
@@ -134,9 +133,9 @@ Partial Public Class Form1
         obmp = New Bitmap(PictureBox16.Image)
         destbmp = New Bitmap(16, 16, Imaging.PixelFormat.Format24bppRgb)
         gr_dest = Graphics.FromImage(destbmp)
-        destRect = New Rectangle(16, 0, 16, 16)
-        destRect2 = New Rectangle(0, 0, 16, 16)
-        gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+        srcRect = New Rectangle(16, 0, 16, 16)
+        destRect = New Rectangle(0, 0, 16, 16)
+        gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
 
         chtr_bmp = destbmp
         gr_dest.Dispose()
@@ -144,9 +143,9 @@ Partial Public Class Form1
         obmp = New Bitmap(PictureBox16.Image)
         destbmp = New Bitmap(16, 16, Imaging.PixelFormat.Format24bppRgb)
         gr_dest = Graphics.FromImage(destbmp)
-        destRect = New Rectangle(0, 16, 16, 16)
-        destRect2 = New Rectangle(0, 0, 16, 16)
-        gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+        srcRect = New Rectangle(0, 16, 16, 16)
+        destRect = New Rectangle(0, 0, 16, 16)
+        gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
 
         chml_bmp = destbmp
         gr_dest.Dispose()
@@ -154,9 +153,9 @@ Partial Public Class Form1
         obmp = New Bitmap(PictureBox16.Image)
         destbmp = New Bitmap(16, 16, Imaging.PixelFormat.Format24bppRgb)
         gr_dest = Graphics.FromImage(destbmp)
-        destRect = New Rectangle(16, 16, 16, 16)
-        destRect2 = New Rectangle(0, 0, 16, 16)
-        gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+        srcRect = New Rectangle(16, 16, 16, 16)
+        destRect = New Rectangle(0, 0, 16, 16)
+        gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
 
         chmr_bmp = destbmp
         gr_dest.Dispose()
@@ -164,9 +163,9 @@ Partial Public Class Form1
         obmp = New Bitmap(PictureBox16.Image)
         destbmp = New Bitmap(16, 16, Imaging.PixelFormat.Format24bppRgb)
         gr_dest = Graphics.FromImage(destbmp)
-        destRect = New Rectangle(0, 32, 16, 16)
-        destRect2 = New Rectangle(0, 0, 16, 16)
-        gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+        srcRect = New Rectangle(0, 32, 16, 16)
+        destRect = New Rectangle(0, 0, 16, 16)
+        gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
 
         chbl_bmp = destbmp
         gr_dest.Dispose()
@@ -174,16 +173,15 @@ Partial Public Class Form1
         obmp = New Bitmap(PictureBox16.Image)
         destbmp = New Bitmap(16, 16, Imaging.PixelFormat.Format24bppRgb)
         gr_dest = Graphics.FromImage(destbmp)
-        destRect = New Rectangle(16, 32, 16, 16)
-        destRect2 = New Rectangle(0, 0, 16, 16)
-        gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+        srcRect = New Rectangle(16, 32, 16, 16)
+        destRect = New Rectangle(0, 0, 16, 16)
+        gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
 
         chbr_bmp = destbmp
         gr_dest.Dispose()
 
         ' Pasting back: each preview is drawn onto a copy of its solid tile, then copied at 1:1
-        ' into its slot, now with destRect2 as the target. The comments below give each slot's
-        ' origin.
+        ' into its slot at destRect. The comments below give each slot's origin.
         sbmp = CType(PictureBox10.Image, Bitmap)
         san_bmp = CType(chtl_bmp.Clone(), Bitmap)
         With Graphics.FromImage(san_bmp)
@@ -195,9 +193,9 @@ Partial Public Class Form1
         obmp = New Bitmap(san_bmp)
         destbmp = CType(PictureBox16.Image, Bitmap)
         gr_dest = Graphics.FromImage(destbmp)
+        srcRect = New Rectangle(0, 0, 16, 16)
         destRect = New Rectangle(0, 0, 16, 16)
-        destRect2 = New Rectangle(0, 0, 16, 16)
-        gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+        gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
         gr_dest.Dispose()
         PictureBox16.Image = destbmp
 
@@ -213,9 +211,9 @@ Partial Public Class Form1
         obmp = New Bitmap(san_bmp)
         destbmp = CType(PictureBox16.Image, Bitmap)
         gr_dest = Graphics.FromImage(destbmp)
-        destRect = New Rectangle(0, 0, 16, 16)
-        destRect2 = New Rectangle(16, 0, 16, 16)
-        gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+        srcRect = New Rectangle(0, 0, 16, 16)
+        destRect = New Rectangle(16, 0, 16, 16)
+        gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
         PictureBox16.Image = destbmp
         gr_dest.Dispose()
         '=0,16
@@ -231,9 +229,9 @@ Partial Public Class Form1
         obmp = New Bitmap(san_bmp)
         destbmp = CType(PictureBox16.Image, Bitmap)
         gr_dest = Graphics.FromImage(destbmp)
-        destRect = New Rectangle(0, 0, 16, 16)
-        destRect2 = New Rectangle(0, 16, 16, 16)
-        gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+        srcRect = New Rectangle(0, 0, 16, 16)
+        destRect = New Rectangle(0, 16, 16, 16)
+        gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
         PictureBox16.Image = destbmp
         gr_dest.Dispose()
         '=16,16
@@ -248,9 +246,9 @@ Partial Public Class Form1
         obmp = New Bitmap(san_bmp)
         destbmp = CType(PictureBox16.Image, Bitmap)
         gr_dest = Graphics.FromImage(destbmp)
-        destRect = New Rectangle(0, 0, 16, 16)
-        destRect2 = New Rectangle(16, 16, 16, 16)
-        gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+        srcRect = New Rectangle(0, 0, 16, 16)
+        destRect = New Rectangle(16, 16, 16, 16)
+        gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
         PictureBox16.Image = destbmp
         gr_dest.Dispose()
         '=0,32
@@ -265,9 +263,9 @@ Partial Public Class Form1
         obmp = New Bitmap(san_bmp)
         destbmp = CType(PictureBox16.Image, Bitmap)
         gr_dest = Graphics.FromImage(destbmp)
-        destRect = New Rectangle(0, 0, 16, 16)
-        destRect2 = New Rectangle(0, 32, 16, 16)
-        gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+        srcRect = New Rectangle(0, 0, 16, 16)
+        destRect = New Rectangle(0, 32, 16, 16)
+        gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
         PictureBox16.Image = destbmp
         gr_dest.Dispose()
         '=16,32
@@ -282,9 +280,9 @@ Partial Public Class Form1
         obmp = New Bitmap(san_bmp)
         destbmp = CType(PictureBox16.Image, Bitmap)
         gr_dest = Graphics.FromImage(destbmp)
-        destRect = New Rectangle(0, 0, 16, 16)
-        destRect2 = New Rectangle(16, 32, 16, 16)
-        gr_dest.DrawImage(obmp, destRect2, destRect, GraphicsUnit.Pixel)
+        srcRect = New Rectangle(0, 0, 16, 16)
+        destRect = New Rectangle(16, 32, 16, 16)
+        gr_dest.DrawImage(obmp, destRect, srcRect, GraphicsUnit.Pixel)
         PictureBox16.Image = destbmp
         gr_dest.Dispose()
 

@@ -472,11 +472,11 @@ Partial Public Class Form1
                         the_skin_fmt.FormatFlags = StringFormatFlags.NoWrap
 
                         Dim bmp As Bitmap
-                        Dim thne_skin_rect As Rectangle
+                        Dim the_skin_rect As Rectangle
                         Dim g As Graphics
 
-                        Dim ing1 As Image
-                        ing1 = PictureBox1.Image
+                        Dim top_image As Image
+                        top_image = PictureBox1.Image
 
 
                         Dim calc_x As Integer = 0
@@ -490,10 +490,10 @@ Partial Public Class Form1
                         bmp = New Bitmap(792, 602, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
                         g = Graphics.FromImage(bmp)
                         g.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
-                        thne_skin_rect = New Rectangle(0, 0, 792, 602)
-                        g.FillRectangle(New SolidBrush(Color.White), thne_skin_rect)
+                        the_skin_rect = New Rectangle(0, 0, 792, 602)
+                        g.FillRectangle(New SolidBrush(Color.White), the_skin_rect)
                         ' PictureBox1's image is scaled to 256x192 whatever its size.
-                        g.DrawImage(ing1, 5, 105, 256, 192)
+                        g.DrawImage(top_image, 5, 105, 256, 192)
 
 
                         g.DrawString(TextBox2.Text, big_f, abrush, 12, 12, the_skin_fmt)

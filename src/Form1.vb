@@ -97,8 +97,8 @@ Partial Public Class Form1
         Dim StringFormat1 As StringFormat
         Dim imga As Image
         Dim gb As Bitmap
-        Dim destRect As Rectangle
         Dim srcRect As Rectangle
+        Dim destRect As Rectangle
         Dim ga_g As Graphics
         Dim g As Graphics
         Dim myBrush As SolidBrush = New SolidBrush(Button10.BackColor)
@@ -188,137 +188,136 @@ Partial Public Class Form1
         gb = PictureBox16.Image
         ga_b = New Bitmap(16, 16, Imaging.PixelFormat.Format32bppArgb)
         ga_g = Graphics.FromImage(ga_b)
-        destRect = New Rectangle(16, 0, 16, 16)
-        srcRect = New Rectangle(0, 0, 16, 16)
-        ' In this DrawImage overload the first rectangle is the destination, so srcRect is where
-        ' the tile lands in ga_b and destRect is the 16x16 region cut from the icon sheet; the
-        ' same holds for every block below.
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        srcRect = New Rectangle(16, 0, 16, 16)
+        destRect = New Rectangle(0, 0, 16, 16)
+        ' srcRect is the 16x16 region cut from the icon sheet and destRect is where it lands in
+        ' ga_b; the same holds for every block below.
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         gb = New Bitmap(ga_b)
 
         ga_g = Graphics.FromImage(img)
-        destRect = New Rectangle(0, 0, 16, 16)
-        srcRect = New Rectangle(0, 16, 16, 16)
+        srcRect = New Rectangle(0, 0, 16, 16)
+        destRect = New Rectangle(0, 16, 16, 16)
         ' MakeTransparent changes only the cropped copy, so the sheet in PictureBox16 keeps its
         ' key colour for the next render; pixels matching Button18's colour let the highlight and
         ' background show through.
         gb.MakeTransparent(Button18.BackColor)
-        ' This pass puts the cropped tile on the preview: srcRect is the screen position, (0,16)
-        ' for this group row, and destRect takes the whole 16x16 crop.
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        ' This pass puts the cropped tile on the preview: destRect is the screen position, (0,16)
+        ' for this group row, and srcRect takes the whole 16x16 crop.
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         ga_g.Dispose()
 
         'Cheats Group 1 UnSelected Icon
         gb = PictureBox16.Image
         ga_b = New Bitmap(16, 16, Imaging.PixelFormat.Format32bppArgb)
         ga_g = Graphics.FromImage(ga_b)
-        destRect = New Rectangle(16, 16, 16, 16)
-        srcRect = New Rectangle(0, 0, 16, 16)
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        srcRect = New Rectangle(16, 16, 16, 16)
+        destRect = New Rectangle(0, 0, 16, 16)
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         gb = New Bitmap(ga_b)
 
         ga_g = Graphics.FromImage(img)
-        destRect = New Rectangle(0, 0, 16, 16)
+        srcRect = New Rectangle(0, 0, 16, 16)
         ' Cheat rows put their icon at x 16, one column in from the group icons at x 0.
-        srcRect = New Rectangle(16, 32, 16, 16)
+        destRect = New Rectangle(16, 32, 16, 16)
         gb.MakeTransparent(Button18.BackColor)
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         ga_g.Dispose()
 
         'Cheats UnSelected Unmarked Icon
         gb = PictureBox16.Image
         ga_b = New Bitmap(16, 16, Imaging.PixelFormat.Format32bppArgb)
         ga_g = Graphics.FromImage(ga_b)
-        destRect = New Rectangle(0, 16, 16, 16)
-        srcRect = New Rectangle(0, 0, 16, 16)
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        srcRect = New Rectangle(0, 16, 16, 16)
+        destRect = New Rectangle(0, 0, 16, 16)
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         gb = New Bitmap(ga_b)
 
         ga_g = Graphics.FromImage(img)
-        destRect = New Rectangle(0, 0, 16, 16)
-        srcRect = New Rectangle(16, 48, 16, 16)
+        srcRect = New Rectangle(0, 0, 16, 16)
+        destRect = New Rectangle(16, 48, 16, 16)
         gb.MakeTransparent(Button18.BackColor)
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         ga_g.Dispose()
 
         'Cheats UnSelected Marked Icon
         gb = PictureBox16.Image
         ga_b = New Bitmap(16, 16, Imaging.PixelFormat.Format32bppArgb)
         ga_g = Graphics.FromImage(ga_b)
-        destRect = New Rectangle(0, 0, 16, 16)
         srcRect = New Rectangle(0, 0, 16, 16)
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        destRect = New Rectangle(0, 0, 16, 16)
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         gb = New Bitmap(ga_b)
 
         ga_g = Graphics.FromImage(img)
-        destRect = New Rectangle(0, 0, 16, 16)
-        srcRect = New Rectangle(0, 64, 16, 16)
+        srcRect = New Rectangle(0, 0, 16, 16)
+        destRect = New Rectangle(0, 64, 16, 16)
         gb.MakeTransparent(Button18.BackColor)
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         ga_g.Dispose()
 
         'Cheats UnSelected Unmarked Icon
         gb = PictureBox16.Image
         ga_b = New Bitmap(16, 16, Imaging.PixelFormat.Format32bppArgb)
         ga_g = Graphics.FromImage(ga_b)
-        destRect = New Rectangle(16, 0, 16, 16)
-        srcRect = New Rectangle(0, 0, 16, 16)
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        srcRect = New Rectangle(16, 0, 16, 16)
+        destRect = New Rectangle(0, 0, 16, 16)
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         gb = New Bitmap(ga_b)
 
         ga_g = Graphics.FromImage(img)
-        destRect = New Rectangle(0, 0, 16, 16)
-        srcRect = New Rectangle(0, 80, 16, 16)
+        srcRect = New Rectangle(0, 0, 16, 16)
+        destRect = New Rectangle(0, 80, 16, 16)
         gb.MakeTransparent(Button18.BackColor)
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         ga_g.Dispose()
 
         'Cheats Unmarked Icon
         gb = PictureBox16.Image
         ga_b = New Bitmap(16, 16, Imaging.PixelFormat.Format32bppArgb)
         ga_g = Graphics.FromImage(ga_b)
-        destRect = New Rectangle(0, 32, 16, 16)
-        srcRect = New Rectangle(0, 0, 16, 16)
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        srcRect = New Rectangle(0, 32, 16, 16)
+        destRect = New Rectangle(0, 0, 16, 16)
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         gb = New Bitmap(ga_b)
 
         ga_g = Graphics.FromImage(img)
-        destRect = New Rectangle(0, 0, 16, 16)
-        srcRect = New Rectangle(16, 96, 16, 16)
+        srcRect = New Rectangle(0, 0, 16, 16)
+        destRect = New Rectangle(16, 96, 16, 16)
         gb.MakeTransparent(Button18.BackColor)
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         ga_g.Dispose()
 
         'Cheats Marked Icon
         gb = PictureBox16.Image
         ga_b = New Bitmap(16, 16, Imaging.PixelFormat.Format32bppArgb)
         ga_g = Graphics.FromImage(ga_b)
-        destRect = New Rectangle(16, 32, 16, 16)
-        srcRect = New Rectangle(0, 0, 16, 16)
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        srcRect = New Rectangle(16, 32, 16, 16)
+        destRect = New Rectangle(0, 0, 16, 16)
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         gb = New Bitmap(ga_b)
 
         ga_g = Graphics.FromImage(img)
-        destRect = New Rectangle(0, 0, 16, 16)
-        srcRect = New Rectangle(16, 112, 16, 16)
+        srcRect = New Rectangle(0, 0, 16, 16)
+        destRect = New Rectangle(16, 112, 16, 16)
         gb.MakeTransparent(Button18.BackColor)
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         ga_g.Dispose()
 
         'Cheats Selected Icon
         gb = PictureBox16.Image
         ga_b = New Bitmap(16, 16, Imaging.PixelFormat.Format32bppArgb)
         ga_g = Graphics.FromImage(ga_b)
-        destRect = New Rectangle(0, 32, 16, 16)
-        srcRect = New Rectangle(0, 0, 16, 16)
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        srcRect = New Rectangle(0, 32, 16, 16)
+        destRect = New Rectangle(0, 0, 16, 16)
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         gb = New Bitmap(ga_b)
 
         ga_g = Graphics.FromImage(img)
-        destRect = New Rectangle(0, 0, 16, 16)
-        srcRect = New Rectangle(16, 128, 16, 16)
+        srcRect = New Rectangle(0, 0, 16, 16)
+        destRect = New Rectangle(16, 128, 16, 16)
         gb.MakeTransparent(Button18.BackColor)
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         ga_g.Dispose()
 
         'GROUP NAME 1
@@ -349,20 +348,20 @@ Partial Public Class Form1
             gb = PictureBox18.Image
             ga_b = New Bitmap(8, 16, Imaging.PixelFormat.Format24bppRgb)
             ga_g = Graphics.FromImage(ga_b)
-            destRect = New Rectangle(0, 48, 8, 16)
-            srcRect = New Rectangle(0, 0, 8, 16)
+            srcRect = New Rectangle(0, 48, 8, 16)
+            destRect = New Rectangle(0, 0, 8, 16)
             ' The track tile is the 8x16 region at (0,48) of the scroll bar sheet; the thumb is
             ' the 8x48 region above it.
-            ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+            ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
             gb = New Bitmap(ga_b)
 
             ga_g = Graphics.FromImage(img)
-            destRect = New Rectangle(0, 0, 8, 16)
+            srcRect = New Rectangle(0, 0, 8, 16)
             ' Ten 16-pixel track tiles fill x 248 to 255 from y 16 to 175, e.g. index 9 lands at y
             ' 160, ending just above the status text at 176.
-            srcRect = New Rectangle(248, index * 16 + 16, 8, 16)
+            destRect = New Rectangle(248, index * 16 + 16, 8, 16)
             gb.MakeTransparent(Button20.BackColor)
-            ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+            ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
             ga_g.Dispose()
 
         Next
@@ -371,18 +370,18 @@ Partial Public Class Form1
         gb = PictureBox18.Image
         ga_b = New Bitmap(8, 48, Imaging.PixelFormat.Format24bppRgb)
         ga_g = Graphics.FromImage(ga_b)
-        destRect = New Rectangle(0, 0, 8, 48)
         srcRect = New Rectangle(0, 0, 8, 48)
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        destRect = New Rectangle(0, 0, 8, 48)
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         gb = New Bitmap(ga_b)
 
         ga_g = Graphics.FromImage(img)
-        destRect = New Rectangle(0, 0, 8, 48)
+        srcRect = New Rectangle(0, 0, 8, 48)
         ' The thumb is drawn after the track so it covers it; scroll_bar_y is offset by 16 to
         ' start below the title row.
-        srcRect = New Rectangle(248, scroll_bar_y + 16, 8, 48)
+        destRect = New Rectangle(248, scroll_bar_y + 16, 8, 48)
         gb.MakeTransparent(Button20.BackColor)
-        ga_g.DrawImage(gb, srcRect, destRect, GraphicsUnit.Pixel)
+        ga_g.DrawImage(gb, destRect, srcRect, GraphicsUnit.Pixel)
         ga_g.Dispose()
 
 
