@@ -25,9 +25,6 @@ Partial Public Class Form1
         OpenFileDialog1.Filter = _filter_all_images
         If (OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
             Dim fsf As String = OpenFileDialog1.FileName
-            Dim fp As String
-            Dim f As IO.FileInfo = My.Computer.FileSystem.GetFileInfo(fsf)
-            fp = f.DirectoryName
             Dim interimImg As Image
             Dim b As Bitmap
             Dim interim_bmp As Bitmap
@@ -210,8 +207,7 @@ Partial Public Class Form1
         End If
         ' SetColor: (enter)key pressed
         If KeyPressed = 13 Then
-            Dim HexColor As Object = HexColorToSystemColor(TextBox11.Text)
-            Button13.BackColor = CType(HexColor, Color)
+            Button13.BackColor = HexColorToSystemColor(TextBox11.Text)
             _MenuIconTransparency = Color.FromArgb(0, Button13.BackColor).ToArgb.ToString("X6")
             ' The text is rewritten from the colour actually applied, so it always ends as six
             ' upper-case hex digits. For example, "ff0000" comes back as "FF0000" if it parses to
@@ -275,9 +271,6 @@ Partial Public Class Form1
         OpenFileDialog1.Filter = _filter_all_images
         If (OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
             Dim fsf As String = OpenFileDialog1.FileName
-            Dim fp As String
-            Dim f As IO.FileInfo = My.Computer.FileSystem.GetFileInfo(fsf)
-            fp = f.DirectoryName
             Dim interimImg As Image
             Dim b As Bitmap
             Dim interim_bmp As Bitmap
@@ -316,7 +309,6 @@ Partial Public Class Form1
             b = CType(PictureBox3.Image, Bitmap)
 
             interim_bmp_1 = New Bitmap(tile_bmp)
-            b = CType(PictureBox3.Image, Bitmap)
             g_1 = Graphics.FromImage(b)
             rect_BMP = New Rectangle(0, 0, 64, 64)
             rect_Img = New Rectangle(0, 0, 64, 64)
@@ -343,9 +335,6 @@ Partial Public Class Form1
         OpenFileDialog1.Filter = _filter_all_images
         If (OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
             Dim fsf As String = OpenFileDialog1.FileName
-            Dim fp As String
-            Dim f As IO.FileInfo = My.Computer.FileSystem.GetFileInfo(fsf)
-            fp = f.DirectoryName
             Dim interimImg As Image
             Dim b As Bitmap
             Dim interim_bmp As Bitmap
@@ -375,7 +364,6 @@ Partial Public Class Form1
             b = CType(PictureBox3.Image, Bitmap)
 
             interim_bmp_1 = New Bitmap(tile_bmp)
-            b = CType(PictureBox3.Image, Bitmap)
             g_1 = Graphics.FromImage(b)
             rect_BMP = New Rectangle(0, 0, 64, 64)
             rect_Img = New Rectangle(64, 0, 64, 64)
@@ -400,9 +388,6 @@ Partial Public Class Form1
         OpenFileDialog1.Filter = _filter_all_images
         If (OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
             Dim fsf As String = OpenFileDialog1.FileName
-            Dim fp As String
-            Dim f As IO.FileInfo = My.Computer.FileSystem.GetFileInfo(fsf)
-            fp = f.DirectoryName
             Dim interimImg As Image
             Dim b As Bitmap
             Dim interim_bmp As Bitmap
@@ -431,7 +416,6 @@ Partial Public Class Form1
             b = CType(PictureBox3.Image, Bitmap)
 
             interim_bmp_1 = New Bitmap(tile_bmp)
-            b = CType(PictureBox3.Image, Bitmap)
             g_1 = Graphics.FromImage(b)
             rect_BMP = New Rectangle(0, 0, 64, 64)
             rect_Img = New Rectangle(64, 64, 64, 64)
@@ -456,9 +440,6 @@ Partial Public Class Form1
         OpenFileDialog1.Filter = _filter_all_images
         If (OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
             Dim fsf As String = OpenFileDialog1.FileName
-            Dim fp As String
-            Dim f As IO.FileInfo = My.Computer.FileSystem.GetFileInfo(fsf)
-            fp = f.DirectoryName
             Dim interimImg As Image
             Dim b As Bitmap
             Dim interim_bmp As Bitmap
@@ -487,7 +468,6 @@ Partial Public Class Form1
             b = CType(PictureBox3.Image, Bitmap)
 
             interim_bmp_1 = New Bitmap(tile_bmp)
-            b = CType(PictureBox3.Image, Bitmap)
             g_1 = Graphics.FromImage(b)
             rect_BMP = New Rectangle(0, 0, 64, 64)
             rect_Img = New Rectangle(64, 128, 64, 64)
@@ -512,9 +492,6 @@ Partial Public Class Form1
         OpenFileDialog1.Filter = _filter_all_images
         If (OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
             Dim fsf As String = OpenFileDialog1.FileName
-            Dim fp As String
-            Dim f As IO.FileInfo = My.Computer.FileSystem.GetFileInfo(fsf)
-            fp = f.DirectoryName
             Dim interimImg As Image
             Dim b As Bitmap
             Dim interim_bmp As Bitmap
@@ -543,7 +520,6 @@ Partial Public Class Form1
             b = CType(PictureBox3.Image, Bitmap)
 
             interim_bmp_1 = New Bitmap(tile_bmp)
-            b = CType(PictureBox3.Image, Bitmap)
             g_1 = Graphics.FromImage(b)
             rect_BMP = New Rectangle(0, 0, 64, 64)
             rect_Img = New Rectangle(0, 128, 64, 64)
@@ -567,9 +543,6 @@ Partial Public Class Form1
         OpenFileDialog1.Filter = _filter_all_images
         If (OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
             Dim fsf As String = OpenFileDialog1.FileName
-            Dim fp As String
-            Dim f As IO.FileInfo = My.Computer.FileSystem.GetFileInfo(fsf)
-            fp = f.DirectoryName
             Dim interimImg As Image
             Dim b As Bitmap
             Dim interim_bmp As Bitmap
@@ -598,7 +571,6 @@ Partial Public Class Form1
             b = CType(PictureBox3.Image, Bitmap)
 
             interim_bmp_1 = New Bitmap(tile_bmp)
-            b = CType(PictureBox3.Image, Bitmap)
             g_1 = Graphics.FromImage(b)
             rect_BMP = New Rectangle(0, 0, 64, 64)
             rect_Img = New Rectangle(0, 64, 64, 64)

@@ -14,9 +14,7 @@ Partial Public Class Form1
         OpenFileDialog1.Filter = _filter_all_images
         If (OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK) Then
             Dim sfilename As String
-            Dim sfilepath As String
             sfilename = OpenFileDialog1.FileName
-            sfilepath = My.Computer.FileSystem.GetFileInfo(sfilename).DirectoryName
             Dim img As Image = GetImageFromFile(sfilename)
 
             'сразу проверяем на размер цикона
@@ -317,11 +315,7 @@ Partial Public Class Form1
             Case 48 To 57, 65 To 70, 97 To 102 'символы 0-9  A-F a-f
                 'обрабатываем
             Case 13 'Enter
-                ' If the result is Nothing, cl still holds its default, Color.Empty, and that
-                ' value is applied to the button.
-                Dim resHeX As Object = HexColorToSystemColor(TextBox12.Text)
-                Dim resHeX_nott As Color = If((resHeX Is Nothing), cl, CType(resHeX, Color))
-                cl = resHeX_nott
+                cl = HexColorToSystemColor(TextBox12.Text)
                 Button18.BackColor = cl
                 ' The colour is read back from the button and written in the same six-digit form
                 ' that Button18_Click produces, so the box ends up showing that form whatever was
@@ -350,9 +344,7 @@ Partial Public Class Form1
         OpenFileDialog1.Filter = _filter_all_images
         If (OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK) Then
             Dim sfilename As String
-            Dim sfilepath As String
             sfilename = OpenFileDialog1.FileName
-            sfilepath = My.Computer.FileSystem.GetFileInfo(sfilename).DirectoryName
             Dim img As Image = GetImageFromFile(sfilename)
 
             'сразу проверяем на размер цикона
@@ -377,7 +369,6 @@ Partial Public Class Form1
             Dim sourceRect As Rectangle
             Dim destRect As Rectangle
             Dim destbmp As New Bitmap(sbmp)
-            obmp = CType(PictureBox16.Image, Bitmap)
             ' Drawing goes straight into the icon bitmap. The bitmaps made by Button16_Click and
             ' Button19_Click are 24-bit; Graphics.FromImage throws on an indexed format.
             g = Graphics.FromImage(obmp)
@@ -403,9 +394,7 @@ Partial Public Class Form1
         OpenFileDialog1.Filter = _filter_all_images
         If (OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK) Then
             Dim sfilename As String
-            Dim sfilepath As String
             sfilename = OpenFileDialog1.FileName
-            sfilepath = My.Computer.FileSystem.GetFileInfo(sfilename).DirectoryName
             Dim img As Image = GetImageFromFile(sfilename)
 
             'сразу проверяем на размер цикона
@@ -429,7 +418,6 @@ Partial Public Class Form1
             Dim sourceRect As Rectangle
             Dim destRect As Rectangle
             Dim destbmp As New Bitmap(sbmp)
-            obmp = CType(PictureBox16.Image, Bitmap)
             g = Graphics.FromImage(obmp)
             sourceRect = New Rectangle(0, 0, 16, 16)
             destRect = New Rectangle(16, 0, 16, 16)
@@ -453,9 +441,7 @@ Partial Public Class Form1
         OpenFileDialog1.Filter = _filter_all_images
         If (OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK) Then
             Dim sfilename As String
-            Dim sfilepath As String
             sfilename = OpenFileDialog1.FileName
-            sfilepath = My.Computer.FileSystem.GetFileInfo(sfilename).DirectoryName
             Dim img As Image = GetImageFromFile(sfilename)
 
             'сразу проверяем на размер цикона
@@ -479,7 +465,6 @@ Partial Public Class Form1
             Dim sourceRect As Rectangle
             Dim destRect As Rectangle
             Dim destbmp As New Bitmap(sbmp)
-            obmp = CType(PictureBox16.Image, Bitmap)
             g = Graphics.FromImage(obmp)
             sourceRect = New Rectangle(0, 0, 16, 16)
             destRect = New Rectangle(0, 16, 16, 16)
@@ -503,9 +488,7 @@ Partial Public Class Form1
         OpenFileDialog1.Filter = _filter_all_images
         If (OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK) Then
             Dim sfilename As String
-            Dim sfilepath As String
             sfilename = OpenFileDialog1.FileName
-            sfilepath = My.Computer.FileSystem.GetFileInfo(sfilename).DirectoryName
             Dim img As Image = GetImageFromFile(sfilename)
 
             'сразу проверяем на размер цикона
@@ -528,7 +511,6 @@ Partial Public Class Form1
             Dim sourceRect As Rectangle
             Dim destRect As Rectangle
             Dim destbmp As New Bitmap(sbmp)
-            obmp = CType(PictureBox16.Image, Bitmap)
             g = Graphics.FromImage(obmp)
             sourceRect = New Rectangle(0, 0, 16, 16)
             destRect = New Rectangle(16, 16, 16, 16)
@@ -552,9 +534,7 @@ Partial Public Class Form1
         OpenFileDialog1.Filter = _filter_all_images
         If (OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK) Then
             Dim sfilename As String
-            Dim sfilepath As String
             sfilename = OpenFileDialog1.FileName
-            sfilepath = My.Computer.FileSystem.GetFileInfo(sfilename).DirectoryName
             Dim img As Image = GetImageFromFile(sfilename)
 
             'сразу проверяем на размер цикона
@@ -577,7 +557,6 @@ Partial Public Class Form1
             Dim sourceRect As Rectangle
             Dim destRect As Rectangle
             Dim destbmp As New Bitmap(sbmp)
-            obmp = CType(PictureBox16.Image, Bitmap)
             g = Graphics.FromImage(obmp)
             sourceRect = New Rectangle(0, 0, 16, 16)
             destRect = New Rectangle(0, 32, 16, 16)

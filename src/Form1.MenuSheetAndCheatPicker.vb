@@ -449,12 +449,8 @@ Partial Public Class Form1
         Dim res As DialogResult = OpenFileDialog1.ShowDialog()
         If res = Windows.Forms.DialogResult.OK Then
             Dim filename As String = OpenFileDialog1.FileName
-            Dim inFolder As String
-            Dim myFileInfo As System.IO.FileInfo
             Dim inImage As System.Drawing.Image
 
-            myFileInfo = My.Computer.FileSystem.GetFileInfo(filename)
-            inFolder = myFileInfo.DirectoryName
             inImage = GetImageFromFile(filename)
 
             ' 32bpp ARGB keeps the source's transparency in this 16x16 preview.
@@ -483,7 +479,6 @@ Partial Public Class Form1
             Dim tl_main As Bitmap = PictureBox16.Image
             Dim bmp_2 As New Bitmap(bmp_bg)
 
-            tl_main = PictureBox16.Image
             Dim gr_main As Graphics = Graphics.FromImage(tl_main)
 
             Dim tl_rec, rec_main As Rectangle

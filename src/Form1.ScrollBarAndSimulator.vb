@@ -14,9 +14,6 @@ Partial Public Class Form1
         OpenFileDialog1.Filter = _filter_all_images
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim the_file As String = OpenFileDialog1.FileName
-            Dim the_path As String
-            Dim an_info As System.IO.FileInfo = My.Computer.FileSystem.GetFileInfo(the_file)
-            the_path = an_info.DirectoryName
             Dim i1 As Image = GetImageFromFile(the_file)
             ' Any source size is stretched to 8x64 without keeping the aspect ratio: 16x128 halves
             ' on both axes, while 100x100 is squashed. 24bpp has no alpha, so transparent source
@@ -126,9 +123,6 @@ Partial Public Class Form1
         OpenFileDialog1.Filter = _filter_all_images
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim the_file As String = OpenFileDialog1.FileName
-            Dim the_path As String
-            Dim an_info As System.IO.FileInfo = My.Computer.FileSystem.GetFileInfo(the_file)
-            the_path = an_info.DirectoryName
             Dim i1 As Image = GetImageFromFile(the_file)
             ' 32bppArgb keeps the rows the image does not cover transparent, so the colour fill
             ' shows through them when this bitmap is composited later.
@@ -149,7 +143,6 @@ Partial Public Class Form1
             Dim startingBitmap As Bitmap
             Dim scaled_bmp As Bitmap = CType(PictureBox18.Image, Bitmap)
             startingBitmap = New Bitmap(nBmp2)
-            scaled_bmp = CType(PictureBox18.Image, Bitmap)
             Dim graphicsObj As Graphics = Graphics.FromImage(scaled_bmp)
             Dim rect As New Rectangle(0, 0, 8, 64)
             Dim destRect As New Rectangle(0, 0, 8, 64)
@@ -460,8 +453,6 @@ Partial Public Class Form1
                 If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
                     screen_folder = FolderBrowserDialog1.SelectedPath
                     'Make a 792*602 image of everything
-                    Dim i As Integer
-                    i = 0
                     With Me
 
                         Dim big_f As New Font("Microsoft Sans Serif", 16, FontStyle.Underline)
@@ -479,8 +470,6 @@ Partial Public Class Form1
                         top_image = PictureBox1.Image
 
 
-                        Dim calc_x As Integer = 0
-                        Dim calc_y As Integer = 48 + 128
 
 
                         ' Layout: three 256x192 columns at x 5, 270 and 531 (ending at 787) and
@@ -512,7 +501,6 @@ Partial Public Class Form1
 
 
                         Dim startingBitmap As Bitmap
-                        Dim scaled_bmp As Bitmap
 
                         Dim graphicsObj As Graphics
 
@@ -522,9 +510,8 @@ Partial Public Class Form1
                         Dim destRect As Rectangle
                         startingBitmap = CType(PictureBox20.Image, Bitmap)
                         ' Draws straight into the collage bitmap, not a copy. Each sim_ call must
-                        ' leave its result in PictureBox20.Image before this cast.
-                        scaled_bmp = bmp
-                        graphicsObj = Graphics.FromImage(scaled_bmp)
+                        ' leave its result in PictureBox20.Image before the cast above.
+                        graphicsObj = Graphics.FromImage(bmp)
                         rect = New Rectangle(0, 0, 256, 192)
                         destRect = New Rectangle(5, 305, 256, 192)
                         graphicsObj.DrawImage(startingBitmap, destRect, rect, GraphicsUnit.Pixel)
@@ -539,8 +526,7 @@ Partial Public Class Form1
                         scroll_bottom_y = 0
                         sim_main_menu()
                         startingBitmap = CType(PictureBox20.Image, Bitmap)
-                        scaled_bmp = bmp
-                        graphicsObj = Graphics.FromImage(scaled_bmp)
+                        graphicsObj = Graphics.FromImage(bmp)
                         rect = New Rectangle(0, 0, 256, 192)
                         destRect = New Rectangle(270, 5, 256, 192)
                         graphicsObj.DrawImage(startingBitmap, destRect, rect, GraphicsUnit.Pixel)
@@ -553,8 +539,7 @@ Partial Public Class Form1
                         scroll_bottom_y = 0
                         sim_cheat_options()
                         startingBitmap = CType(PictureBox20.Image, Bitmap)
-                        scaled_bmp = bmp
-                        graphicsObj = Graphics.FromImage(scaled_bmp)
+                        graphicsObj = Graphics.FromImage(bmp)
                         rect = New Rectangle(0, 0, 256, 192)
                         destRect = New Rectangle(270, 205, 256, 192)
                         graphicsObj.DrawImage(startingBitmap, destRect, rect, GraphicsUnit.Pixel)
@@ -567,8 +552,7 @@ Partial Public Class Form1
                         scroll_bottom_y = 0
                         sim_settings()
                         startingBitmap = CType(PictureBox20.Image, Bitmap)
-                        scaled_bmp = bmp
-                        graphicsObj = Graphics.FromImage(scaled_bmp)
+                        graphicsObj = Graphics.FromImage(bmp)
                         rect = New Rectangle(0, 0, 256, 192)
                         destRect = New Rectangle(270, 405, 256, 192)
                         graphicsObj.DrawImage(startingBitmap, destRect, rect, GraphicsUnit.Pixel)
@@ -580,8 +564,7 @@ Partial Public Class Form1
                         scroll_bottom_y = 0
                         sim_view_rom()
                         startingBitmap = CType(PictureBox20.Image, Bitmap)
-                        scaled_bmp = bmp
-                        graphicsObj = Graphics.FromImage(scaled_bmp)
+                        graphicsObj = Graphics.FromImage(bmp)
                         rect = New Rectangle(0, 0, 256, 192)
                         destRect = New Rectangle(531, 5, 256, 192)
                         graphicsObj.DrawImage(startingBitmap, destRect, rect, GraphicsUnit.Pixel)
@@ -594,8 +577,7 @@ Partial Public Class Form1
                         scroll_bottom_y = 0
                         sim_view_file()
                         startingBitmap = CType(PictureBox20.Image, Bitmap)
-                        scaled_bmp = bmp
-                        graphicsObj = Graphics.FromImage(scaled_bmp)
+                        graphicsObj = Graphics.FromImage(bmp)
                         rect = New Rectangle(0, 0, 256, 192)
                         destRect = New Rectangle(531, 205, 256, 192)
                         graphicsObj.DrawImage(startingBitmap, destRect, rect, GraphicsUnit.Pixel)
@@ -607,8 +589,7 @@ Partial Public Class Form1
                         scroll_bottom_y = 0
                         sim_enable_cheats()
                         startingBitmap = CType(PictureBox20.Image, Bitmap)
-                        scaled_bmp = bmp
-                        graphicsObj = Graphics.FromImage(scaled_bmp)
+                        graphicsObj = Graphics.FromImage(bmp)
                         rect = New Rectangle(0, 0, 256, 192)
                         destRect = New Rectangle(531, 405, 256, 192)
                         graphicsObj.DrawImage(startingBitmap, destRect, rect, GraphicsUnit.Pixel)
@@ -635,11 +616,9 @@ Partial Public Class Form1
         ' SelectedIndex is -1 when nothing is selected, and that value is applied and saved as is.
         language = ComboBox2.SelectedIndex
         change_language()
-        Dim x As String
-        x = language.ToString
         ' SaveSetting stores the value under the current user's VB program settings in the
         ' registry, so the choice survives restarts.
-        SaveSetting("DSLite Skin Editor", "Settings", "Language1.2", x)
+        SaveSetting("DSLite Skin Editor", "Settings", "Language1.2", language.ToString)
         ' Forces one simulator redraw on the next tick, even when the simulator tab is not active.
         simulator_load = True
         TabControl1.Focus()

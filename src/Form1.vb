@@ -110,7 +110,6 @@ Partial Public Class Form1
 
         Dim str_length As SizeF
         Dim ga_b As Bitmap
-        Dim destRect_b As Rectangle
         Dim top_start As Integer = 0
         ' 176 is 192 minus one 16-pixel row, the status line at the bottom of the frame.
         Dim bot_start As Integer = 176
